@@ -12,7 +12,7 @@ Public Class Form1Tests
         End Using
     End Function
 
-    ' Pumps the form's messages until the condition holds, for at most twenty seconds.
+    ' Pumps this thread's window messages until the condition holds, for at most twenty seconds.
     Private Shared Sub PumpUntil(condition As Func(Of Boolean))
         Dim deadline = Date.Now.AddSeconds(20)
         Do Until condition() OrElse Date.Now > deadline
