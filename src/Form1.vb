@@ -39,21 +39,19 @@ Public Class Form1
         ' Pos1 is top-left, matching the designer location (12, 12) and Margin 12.
         Select Case CurPos
             Case BtnPos.Pos1
-                NewLeft = Me.Width - (Margin + Button1.Width)
+                NewLeft = Me.ClientSize.Width - (Margin + Button1.Width)
                 NewTop = Margin
                 CurPos = BtnPos.Pos2
 
             Case BtnPos.Pos2
-                NewLeft = Me.Width - (Margin + Button1.Width)
-                ' Me.Width and Me.Height are the outer form size, borders and title bar included.
-                ' Subtracting a second button height keeps the button inside the client area. With
-                ' Button1 75 wide, Left = Width - 87.
-                NewTop = Me.Height - (Margin + (2 * Button1.Height))
+                NewLeft = Me.ClientSize.Width - (Margin + Button1.Width)
+                ' ClientSize leaves out the borders and title bar, so Margin is kept on every side.
+                NewTop = Me.ClientSize.Height - (Margin + Button1.Height)
                 CurPos = BtnPos.Pos3
 
             Case BtnPos.Pos3
                 NewLeft = Margin
-                NewTop = Me.Height - (Margin + (2 * Button1.Height))
+                NewTop = Me.ClientSize.Height - (Margin + Button1.Height)
                 CurPos = BtnPos.Pos4
             Case BtnPos.Pos4
                 NewLeft = Margin

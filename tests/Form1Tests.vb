@@ -88,8 +88,8 @@ Public Class Form1Tests
         Using form As New Form1()
             form.Show()
             Dim button = CType(form.Controls("Button1"), Button)
-            Dim right = form.Width - (12 + button.Width)
-            Dim bottom = form.Height - (12 + 2 * button.Height)
+            Dim right = form.ClientSize.Width - (12 + button.Width)
+            Dim bottom = form.ClientSize.Height - (12 + button.Height)
             Holding("alt", form, Sub()
                                      For Each corner In {New Point(right, 12), New Point(right, bottom), New Point(12, bottom), New Point(12, 12)}
                                          Assert.False(ClickOpensDialog(button))
