@@ -19,8 +19,6 @@ Public Class Form1
     End Enum
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        'get the current mouse event info (Nothing when clicked by keyboard)
-        Dim mea As MouseEventArgs = TryCast(e, MouseEventArgs)
         'Check for Key Modifier for acting on the button (which ever button)
         If (ModifierKeys And Keys.Alt) <> 0 Then
             'move button
